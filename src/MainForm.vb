@@ -709,7 +709,7 @@ Friend Class Mainform
 
                 With MSComm1
                     ' The port number is the text after "COM", so "COM12" opens port 12.
-                    .CommPort = CShort(Val(Mid(ComboCOMPorts.SelectedItem, 4)))     ' set com port to connect to
+                    .CommPort = CShort(Val(Mid(ComboCOMPorts.Text, 4)))     ' set com port to connect to
                     .Settings = "38400,N,8,1"                                               ' Settings
                     ' Threshold and InputLen both equal one frame of 1005 bytes, so each OnComm
                     ' read delivers one whole frame.
