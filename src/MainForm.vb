@@ -130,7 +130,7 @@ Friend Class Mainform
 
             ' After the two header lines come 200 lines of four raw channel bytes separated by
             ' "|".
-            For I = 1 To 200
+            For I = 0 To 199
                 value = LineInput(1)
                 Values = value.Split("|")
                 For B = 0 To 3
@@ -435,7 +435,7 @@ Friend Class Mainform
 
         ' Steigende Flanken suchen
 
-        For I = 1 To 4
+        For I = 0 To 3
             aktposflank = 1  'Absicherung gegen Endlosschleife
             lastposflank = FindFlanke(I, flankwert, 1)
             Do While aktposflank > 0
