@@ -528,9 +528,9 @@ Friend Class Mainform
                 Dim sum, avg As Double
                 Dim B, Kan As Byte
 
-                ' Val reads only a period as the decimal separator. An entry of "-0,9" yields 0,
-                ' which sets every magnitude to 0.
-                SensorDruck = Val(Kalibrierung.T_Kalibwert.Text)
+                ' Val reads only a period as the decimal separator, so a comma as in "-0,9" is
+                ' turned into one first.
+                SensorDruck = Val(Kalibrierung.T_Kalibwert.Text.Replace(",", "."))
                 For Kan = 0 To 3
                     sum = 0
                     For B = 0 To 199
