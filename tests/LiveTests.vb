@@ -5,7 +5,6 @@ Public Class LiveTests
 
     <Fact>
     Public Sub LiveStreamFromTheDeviceOnCom1IsDrawn()
-        Store("-0.005|-0.005|-0.005|-0.005", "0.1|0.1|0.1|0.1")
         File.Delete("COM1")
         Dim device As Process = Process.Start(New ProcessStartInfo("socat", "-u EXEC:""mono Synchrontester.exe 50"" PTY,link=COM1,raw,echo=0") With {.UseShellExecute = False})
         Try

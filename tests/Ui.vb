@@ -4,13 +4,18 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Drives Mainform as a user does: Start and Stop from a Timer, modal windows answered from a
-' Timer. Each test class that inherits FormTest gets Kalibrierung.ksk put back after each test.
+' Timer. Each test that inherits FormTest starts with the calibration -0.005 and 0.1 on every
+' channel and gets Kalibrierung.ksk put back after it.
 Public MustInherit Class FormTest
     Implements IDisposable
 
     Private ReadOnly storedKsk As String = File.ReadAllText(Mainform.KALFILE)
     ' What the last message box answered by Answer said.
     Protected Said As String
+
+    Public Sub New()
+        Store("-0.005|-0.005|-0.005|-0.005", "0.1|0.1|0.1|0.1")
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         File.WriteAllText(Mainform.KALFILE, storedKsk)
