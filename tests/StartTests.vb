@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class StartTests
     Inherits FormTest
 
@@ -17,6 +15,7 @@ Public Class StartTests
                 Assert.Equal({0.11, 0.12, 0.13, 0.14, 0}, f.HWOff)
                 Assert.Contains("StartTest.kss", f.ComboCOMPorts.Items.Cast(Of String))
                 Assert.Contains("StartTest.ksf", f.ComboFiles.Items.Cast(Of String))
+                Assert.NotNull(f.BackgroundImage)
             End Using
         Finally
             File.Delete(stream)

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Drives Mainform as a user does: Start and Stop from a Timer, modal windows answered from a
