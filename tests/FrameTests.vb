@@ -9,8 +9,9 @@ Public Class FrameTests
         For S As Integer = 0 To 199
             lines.Add(value(0, S) & "|" & value(1, S) & "|" & value(2, S) & "|" & value(3, S))
         Next
-        File.WriteAllLines(Path.Combine(Application.StartupPath, name), lines)
-        Return Path.Combine(Application.StartupPath, name)
+        Dim framePath As String = Path.Combine(Application.StartupPath, name)
+        File.WriteAllLines(framePath, lines)
+        Return framePath
     End Function
 
     Private Shared Function Label(ByVal bar As Double) As String
