@@ -1093,7 +1093,8 @@ Friend Class Mainform
         centerval = Anzeige.Height - 5 ' Offsetberechnung 
 
         hoeh = Anzeige.Height - 10  'Welche Auflösung hat der Sensor in Pixeln
-        Verzerrung = hoeh / (maxdispval - mindispval)
+        ' An empty range leaves Verzerrung 0, so every value lands on the bottom line.
+        If maxdispval <> mindispval Then Verzerrung = hoeh / (maxdispval - mindispval)
         YPos = centerval + (mindispval - Value) * Verzerrung
 
         Return YPos

@@ -50,6 +50,7 @@ Public Class FrameTests
         End Try
     End Sub
 
+    ' Before any frame the drawn range is empty: the view options and a bad file draw flat lines.
     <Fact>
     Public Sub AFrameFileWithAnotherHeaderSaysSoAndKeepsTheFrameShown()
         Dim good As String = WriteFrame("GoodTest.ksf", "-0.005|-0.005|-0.005|-0.005", "0.1|0.1|0.1|0.1", Wave)
@@ -58,7 +59,19 @@ Public Class FrameTests
         Try
             Using f As New Mainform()
                 f.Show()
+                f.ChNormY.Checked = True
+                f.ChNormX.Checked = True
+                Answer("OK")
+                f.ComboFiles.SelectedItem = "HeaderTest.ksf"
+                Assert.Equal("Unbekanntes Fileformat", Said)
+                Assert.Equal("0.00", f.L_MinBar.Text)
+                Assert.Equal("0.00", f.L_MaxBar.Text)
+                f.ChNormY.Checked = False
+                f.ChNormX.Checked = False
                 f.ComboFiles.SelectedItem = "GoodTest.ksf"
+                Assert.Equal(Label(-0.005 * 255 + 0.1), f.L_MinBar.Text)
+                AssertData(f, Wave)
+                Said = Nothing
                 Answer("OK")
                 f.ComboFiles.SelectedItem = "HeaderTest.ksf"
                 Assert.Equal("Unbekanntes Fileformat", Said)
