@@ -64,8 +64,8 @@ Public Class FrameTests
                 Answer("OK")
                 f.ComboFiles.SelectedItem = "HeaderTest.ksf"
                 Assert.Equal("Unbekanntes Fileformat", Said)
-                Assert.Equal("0.00", f.L_MinBar.Text)
-                Assert.Equal("0.00", f.L_MaxBar.Text)
+                Assert.Equal(Label(0), f.L_MinBar.Text)
+                Assert.Equal(Label(0), f.L_MaxBar.Text)
                 f.ChNormY.Checked = False
                 f.ChNormX.Checked = False
                 f.ComboFiles.SelectedItem = "GoodTest.ksf"
