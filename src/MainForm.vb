@@ -248,8 +248,8 @@ Friend Class Mainform
         Dim i As Integer
 
 
-        ' Lines are replayed in a loop, one per tick, wrapping back to the first. An empty fstream
-        ' makes this index fail on the first tick.
+        ' Lines are replayed in a loop, one per tick, wrapping back to the first. The timer only
+        ' runs when fstream holds at least one line.
         output = fstream(fspointer)
         fspointer = fspointer + 1
         If fspointer = fstream.Count Then
@@ -765,9 +765,9 @@ Friend Class Mainform
 
                     fspointer = 0
 
-                    ' One replayed frame is played every 500 ms.
+                    ' One replayed frame is played every 500 ms. A file without frames plays nothing.
                     Time_Stream.Interval = 500
-                    Time_Stream.Enabled = True
+                    Time_Stream.Enabled = fstream.Count > 0
 
                 Else
                     MsgBox("Unbekanntes Fileformat")

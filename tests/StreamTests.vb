@@ -39,6 +39,20 @@ Public Class StreamTests
     End Sub
 
     <Fact>
+    Public Sub ReplayOfAStreamWithoutFramesRunsUntilStopAndShowsNothing()
+        Dim name As String = Path.GetFullPath("EmptyTest.kss")
+        WriteStream(name)
+        Using f As New Mainform()
+            f.Show()
+            f.ComboCOMPorts.Text = name
+            Dim started As Date = Now
+            Run(f, Function() (Now - started).TotalSeconds > 1.2)
+            Assert.Equal("Start", f.Button_Connect.Text)
+            Assert.Equal("0000", f.UPM.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProtokollierenRecordsTheReceivedFramesAsAStreamThatPlaysBack()
         Dim source As String = Path.GetFullPath("RecordSource.kss")
         Dim recorded As String = Path.GetFullPath("Recorded.kss")
