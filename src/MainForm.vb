@@ -732,7 +732,7 @@ Friend Class Mainform
             Else                                                                            ' read frames from textfile
                 ReDim Values(4)
                 ' Load File to Datatable
-                MyFileName = ComboCOMPorts.Text
+                MyFileName = Path.Combine(Application.StartupPath, ComboCOMPorts.Text)
                 FileOpen(2, MyFileName, OpenMode.Input) ' Open a text file for reading 
 
                 ' read header
