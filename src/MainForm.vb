@@ -963,6 +963,8 @@ Friend Class Mainform
             oldxval = newxval
         Next
 
+        ImageGraphics.Dispose()
+        If Anzeige.Image IsNot Nothing Then Anzeige.Image.Dispose()
         Anzeige.Image = MyImage
 
         ' #############################################################
@@ -1023,6 +1025,8 @@ Friend Class Mainform
             Next
         Next
 
+        ImageGraphics2.Dispose()
+        If Anzeige2.Image IsNot Nothing Then Anzeige2.Image.Dispose()
         Anzeige2.Image = MyImage2
 
         ' Bild erstellen und zeichnen
@@ -1047,7 +1051,10 @@ Friend Class Mainform
 
         Next
 
+        ImageGraphics3.Dispose()
+        If AnzUmin.Image IsNot Nothing Then AnzUmin.Image.Dispose()
         AnzUmin.Image = MyImage3
+        GraphPen.Dispose()
 
     End Sub
 
