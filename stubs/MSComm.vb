@@ -11,7 +11,7 @@ Namespace MSCommLib
         Public Event OnComm()
 
         Public Property CommPort As Short
-        ' Kept as given: a pseudo-terminal has no baud rate.
+        ' Not used: a pseudo-terminal has no baud rate.
         Public Property Settings As String
         Public Property RThreshold As Short
         Public Property InputLen As Short
